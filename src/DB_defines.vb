@@ -1,4 +1,4 @@
-Module DB_defines
+Public Module DB_defines
 
     ''' <summary>
     ''' These are the settings store's table names.

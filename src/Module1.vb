@@ -54,11 +54,11 @@ Public Module Module1
     Public ManualFSpec As FileSpecDef
 
     Public Sub Main()
-        ' Visual styles apply only to controls created after this call, so it stays before Form2
+        ' Visual styles apply only to controls created after this call, so it stays before Form1
         ' is made.
         Application.EnableVisualStyles()
         Application.DoEvents()
-        Application.Run(New Form2())
+        Application.Run(New Form1())
     End Sub
     Public ManualFSpecOutFolders() As String
 
@@ -184,6 +184,74 @@ Public Module Module1
         ' The output name keeps the input extension: outfname plus Qext.
         Return TSK_dofile(taskindex, DQueMsg.FilePath, FSentry.FS_reformat, WatchINDBTBL(DQueMsg.Minx).IF_processaction, DQueMsg.FilePath + "\" + DQueMsg.FileName + DQueMsg.FileExtension, outfname + Qext, FSentry)
 
+    End Function
+    ''' <summary>
+    ''' Starts a TaskClass thread on one file in slot taskindex, which FmtInFile then marks busy.
+    ''' The manual slot takes the output folders Form2 handed back; a watched folder's task takes
+    ''' the OF_TBL rows owned by the spec (by the folder itself for no-spec-found files). Returns
+    ''' 0 when the task started, -1 when there is no output folder to copy to.
+    ''' </summary>
+    Public Function TSK_dofile(ByVal taskindex As Integer, ByVal infolder As String, ByVal reformat As Integer, ByVal processaction As Integer, ByVal inpathfilename As String, ByVal outfilename As String, ByVal FSentry As FileSpecDef) As Integer
+        Dim task As New TaskClass
+        If StrComp(infolder, MANUALinfolder) = 0 Then
+            task.outfolders = ManualFSpecOutFolders
+        Else
+            Dim outDT As DataTable = filcpyDB.OutFolderFindAllByFolderOwner(FSentry.FS_folder, FSentry.FS_spec)
+            If outDT IsNot Nothing AndAlso outDT.Rows.Count > 0 Then
+                ReDim task.outfolders(outDT.Rows.Count - 1)
+                For xi As Integer = 0 To outDT.Rows.Count - 1
+                    task.outfolders(xi) = outDT.Rows(xi).Item("OF_outfolder")
+                Next
+            End If
+        End If
+        If task.outfolders Is Nothing OrElse task.outfolders.Length = 0 Then
+            Dim emsg As New FileNameQueMsg()
+            emsg.Minx = 0
+            emsg.Mtyp = TSKerr
+            emsg.FilePath = inpathfilename
+            emsg.FileName = "ERR: TASK(" + CStr(taskindex) + ") no output folders"
+            emsg.FileExtension = "for file spec= " & FSentry.FS_spec
+            FileNameQue.Enqueue(emsg)
+            Return -1
+        End If
+        task.TSKindex = taskindex
+        task.inpathfilename = inpathfilename
+        task.processaction = processaction
+        task.outfilename = outfilename
+        task.formatit = (reformat <> 0)
+        task.inrecsz = FSentry.FS_inrec
+        task.incr = FSentry.FS_incr
+        task.inlf = FSentry.FS_inlf
+        task.outrecsz = FSentry.FS_outrec
+        task.outcr = FSentry.FS_outcr
+        task.outlf = FSentry.FS_outlf
+        FmtInFile(taskindex) = inpathfilename
+        FmtObj(taskindex) = task
+        FmtThread(taskindex) = New System.Threading.Thread(AddressOf task.Dispatch)
+        FmtThread(taskindex).Start()
+        Return 0
+    End Function
+    ''' <summary>
+    ''' Starts the watch of one input folder in slot watchindx: its IF_TBL entry, its file specs,
+    ''' and an FSWClass running Dispatch on a thread of its own. Returns "" when the watch started,
+    ''' else the reason it did not.
+    ''' </summary>
+    Public Function FSW_dowatch(ByVal watchindx As Integer, ByVal folder As String) As String
+        WatchINDBTBL(watchindx) = Nothing
+        WatchINDBTBL(watchindx).IF_folder = folder
+        If filcpyDB.InFolderFind(WatchINDBTBL(watchindx)) < 1 Then
+            Return "not started: input folder not found in the database " & filcpyDB.GetLastExceptionMsg()
+        End If
+        WatchFSDBTBL(watchindx) = filcpyDB.FileSpecFindAllByInFolder(folder)
+        If WatchFSDBTBL(watchindx) Is Nothing Then
+            Return "not started: " & filcpyDB.GetLastExceptionMsg()
+        End If
+        WatchObj(watchindx) = New FSWClass
+        WatchObj(watchindx).MyIndex = watchindx
+        WatchObj(watchindx).FSWpath = folder
+        WatchThread(watchindx) = New System.Threading.Thread(AddressOf WatchObj(watchindx).Dispatch)
+        WatchThread(watchindx).Start()
+        Return ""
     End Function
     ''' <summary>
     ''' Copies one file-spec row into a FileSpecDef. With Option Strict Off each column is converted
