@@ -97,6 +97,7 @@ transform:
                 Thread.Sleep(10)
             Else
                 'folder not found then error
+                err = err + 1
                 cnt = cnt + 1
             End If
         End While
@@ -531,6 +532,7 @@ move2error:
                         f_output.CopyTo(outpathfilename)
                     Else
                         'folder not found then error
+                        lx = lx + 1
                         rtn = rtn - 1
                     End If
                 End While
