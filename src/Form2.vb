@@ -529,18 +529,43 @@ Public Class Form2
 
     ' FILESPEC NAME PROCESSECS
     Private Sub FSCopyALLExcludeOutFoldersMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FSCopyALLExcludeOutFoldersMenuItem.Click
-
+        FScopyALL(False)
     End Sub
 
     Private Sub FSCopyALLIncludeOutFoldersMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FSCopyALLIncludeOutFoldersMenuItem.Click
-
+        FScopyALL(True)
     End Sub
     ''' <summary>
-    ''' Copies the displayed spec from this folder to one chosen in Form3. Returns 0 only when the
-    ''' add in the target succeeds. An empty name, or a spec not in the database, returns -1 without
-    ''' a message.
+    ''' Copies every spec in the list, each as FScopybasic copies the displayed one, to one input
+    ''' folder picked once in Form3, with each spec's output folders when outfolders is True.
     ''' </summary>
-    Private Function FScopybasic() As Integer
+    Private Sub FScopyALL(ByVal outfolders As Boolean)
+        If CopyToInFolder() <> 0 Then
+            Exit Sub
+        End If
+        Dim cnt As Integer = 0
+        Dim outcnt As Integer = 0
+        For ix As Integer = 0 To SpecNameCBox2.Items.Count - 1
+            SpecNameCBox2.Text = SpecNameCBox2.Items.Item(ix).ToString
+            If FScopybasic(False) = 0 Then
+                cnt += 1
+                If outfolders Then
+                    outcnt += FScopyoutfolders()
+                End If
+            End If
+        Next
+        If outfolders Then
+            MsgBox("Copied ALL File Specs(" & CStr(cnt) & ") and their Output Folders(" & CStr(outcnt) & ") to " & Form3Response)
+        Else
+            MsgBox("Copied ALL File Specs(" & CStr(cnt) & ") to " & Form3Response)
+        End If
+    End Sub
+    ''' <summary>
+    ''' Copies the displayed spec from this folder to one chosen in Form3, or with pickfolder False
+    ''' to the one already in Form3Response. Returns 0 only when the add in the target succeeds. An
+    ''' empty name, or a spec not in the database, returns -1 without a message.
+    ''' </summary>
+    Private Function FScopybasic(Optional ByVal pickfolder As Boolean = True) As Integer
 
         Dim rv As Integer = -1
         Dim infile As String = SpecNameCBox2.Text
@@ -560,7 +585,7 @@ Public Class Form2
             ' Shows the stored spec again, replacing any unsaved edits on screen. The copy below
             ' uses FS_spec as read from the database, not the form.
             FSfillinform()
-            num = CopyToInFolder()
+            num = If(pickfolder, CopyToInFolder(), 0)
             If num <> 0 Then
                 Return rv
             End If
@@ -609,30 +634,36 @@ Public Class Form2
         SpecNameCBox2.Text = UCase(Trim(SpecNameCBox2.Text))
         If FScopybasic() = 0 Then
             MsgBox("Copied File Spec Name " & SpecNameCBox2.Text & " to " & Form3Response & " OK")
-            ' The list here is the one rebuilt from the database by FScopybasic. The number shown
-            ' counts adds that returned above 0.
             If SpecOutFolderCBox.Items.Count > 0 Then
-                Dim badcount As Integer = 0
-                Dim outF As DB_defines.OutFolderDef
-                outF = Nothing
-                outF.OF_folder = Form3Response
-                outF.OF_owner = SpecNameCBox2.Text
-                outF.OF_xtrastr1 = ""
-                outF.OF_xtrastr2 = ""
-                Dim ix As Integer = SpecOutFolderCBox.Items.Count
-                Do While ix > 0
-                    ix -= 1
-                    outF.OF_outfolder = SpecOutFolderCBox.Items.Item(ix).ToString
-                    If filcpyDB.OutFolderAdd(outF) > 0 Then
-                        badcount += 1
-                    End If
-                Loop
-                MsgBox("Copied File Spec Name " & SpecNameCBox2.Text & " Output Folders(" & CStr(badcount) & ")")
+                MsgBox("Copied File Spec Name " & SpecNameCBox2.Text & " Output Folders(" & CStr(FScopyoutfolders()) & ")")
             End If
         Else
             MsgBox("File Spec Name " & SpecNameCBox2.Text & " NOT copied to " & Form3Response)
         End If
     End Sub
+    ''' <summary>
+    ''' Adds the displayed spec's output folders to the same spec in Form3Response. The list here is
+    ''' the one rebuilt from the database by FScopybasic. The number returned counts adds that
+    ''' returned above 0.
+    ''' </summary>
+    Private Function FScopyoutfolders() As Integer
+        Dim badcount As Integer = 0
+        Dim outF As DB_defines.OutFolderDef
+        outF = Nothing
+        outF.OF_folder = Form3Response
+        outF.OF_owner = SpecNameCBox2.Text
+        outF.OF_xtrastr1 = ""
+        outF.OF_xtrastr2 = ""
+        Dim ix As Integer = SpecOutFolderCBox.Items.Count
+        Do While ix > 0
+            ix -= 1
+            outF.OF_outfolder = SpecOutFolderCBox.Items.Item(ix).ToString
+            If filcpyDB.OutFolderAdd(outF) > 0 Then
+                badcount += 1
+            End If
+        Loop
+        Return badcount
+    End Function
     ''' <summary>
     ''' Output folders are removed only for specs whose delete returned above 0, and cnt counts
     ''' those specs. Both lists are cleared whatever the results.
