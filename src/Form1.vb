@@ -834,9 +834,11 @@ Public Class Form1
 
                 ' Types 11 to 14 are file events from the watch folders. They are passed on to the
                 ' task queue only when Minx is not negative and the form is not terminating. The
-                ' debug checkboxes control logging only, not whether the event is queued.
+                ' debug checkboxes control logging only, not whether the event is queued. Type 11,
+                ' a file found when its watch starts, is listed and queued only when Process
+                ' Current Files on Start is set.
                 Case 11
-                    If DQueMsg.Minx >= 0 And terminate = False Then
+                    If DQueMsg.Minx >= 0 And terminate = False And ProcessCurrentFilesOnStart Then
                         If DBGstartCB.Checked Then
                             ListView1.Items.Insert(0, dstr & " File LST(" & DQueMsg.Minx & ")" & msg)
                         End If
@@ -1081,6 +1083,11 @@ Public Class Form1
         auto_startup = Reg.GetKey("", "DisplayEnaTask", "N")
         If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
             DBGtaskCB.Checked = True
+        End If
+        auto_startup = Reg.GetKey("", "AutoStartCurFiles", "N")
+        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+            ProcessCurrentCB.Checked = True
+            ProcessCurrentFilesOnStart = True
         End If
         Application.DoEvents()
         ' ******************************************************
