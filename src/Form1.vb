@@ -140,6 +140,7 @@ Public Class Form1
             work.FileExtension = ""
         End If
         FileNameQue.Enqueue(work)
+        Me.Cursor = Cursors.Default
     End Sub
     ' ********************************************************
     ' TERMINATE ALL WATCH FOLDER THREADS
@@ -585,6 +586,7 @@ Public Class Form1
                     ' ********************************************************************************************************************************************************
                 End SyncLock
                 RB0.Checked = True
+                activity_select = 0
                 ActivityTmr.Enabled = True
             Else
                 Exit Sub

@@ -770,6 +770,7 @@ Public Class Form2
 
     Private Sub FSoutfolderBTN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FSoutfolderBTN.Click
 
+        SpecNameCBox2.Text = UCase(Trim(SpecNameCBox2.Text))
         If SpecNameCBox2.Text.Length = 0 Then
             MsgBox("No File Spec Selected")
             Exit Sub

@@ -104,7 +104,7 @@ transform:
 
 availcheck:
         ' The source is flagged or deleted unless the run is being requeued. An error result (-1)
-        ' still reaches this step.
+        ' still reaches this step, though the source is deleted only when no copy failed.
         If rtn <= 0 Then
             If Me.processaction = 1 Then
                 ' Each bit is tested before the Xor, so the Xor only clears it and never sets it.
@@ -116,8 +116,8 @@ availcheck:
                 End If
             ElseIf Me.processaction = 2 Then
                 f_input.Attributes = f_input.Attributes Or FileAttributes.Offline
-            Else
-                ' Any processaction other than 1 or 2 deletes the source.
+            ElseIf cnt = 0 Then
+                ' Any processaction other than 1 or 2 deletes the source once every copy was made.
                 f_input.Delete()
             End If
         End If
@@ -438,7 +438,7 @@ move2error:
                 ' Without the delimiter flag, any line break in the sample is rejected.
                 If fl1inbuf.Length < chksz Then
                     TskFile.Minx = 0
-                    TskFile.Mtyp = 28
+                    TskFile.Mtyp = 29
                     TskFile.FilePath = inpathfilename
                     TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") input file delimiter found but not specified"
                     TskFile.FileExtension = ""

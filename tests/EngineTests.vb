@@ -102,6 +102,27 @@ Public Class EngineTests
         Assert.Equal("with errors(1) encountered", msgs.Last().FileExtension)
     End Sub
 
+    ''' <summary>
+    ''' With Delete File set, a task whose only output folder is missing keeps its source: the copy
+    ''' skips the folder, and the reformat traps and renames the source to .ERROR.
+    ''' </summary>
+    <Theory>
+    <InlineData(0)>
+    <InlineData(1)>
+    Public Sub FailedTaskDoesNotDeleteItsSource(ByVal reformat As Integer)
+        FreshDatabase()
+        Dim inDir As String = NewFolder()
+        File.WriteAllText(Path.Combine(inDir, "ORDERS.TXT"), "ORDER 1" & vbCrLf)
+        ManualFSpecOutFolders = {Path.Combine(inDir, "GONE")}
+        Dim spec As FileSpecDef = NewSpec(MANUALinfolder, "*.TXT")
+        spec.FS_incr = 1
+
+        Assert.Equal(0, TSK_dofile(0, MANUALinfolder, reformat, 0, Path.Combine(inDir, "ORDERS.TXT"), "ORDERS.TXT", spec))
+        WaitTask(0)
+
+        Assert.Equal("ORDER 1" & vbCrLf, File.ReadAllText(Directory.GetFiles(inDir).Single()))
+    End Sub
+
     <Fact>
     Public Sub TaskWithoutOutputFoldersIsNotStarted()
         FreshDatabase()
