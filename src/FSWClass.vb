@@ -93,7 +93,8 @@ Public Class FSWClass
 
     ''' <summary>
     ''' Blocks until endthread is set or the folder disappears. The "..START" marker comes first,
-    ''' then existing files, then watcher events.
+    ''' then existing files. The watcher starts before the listing, so no file created meanwhile is
+    ''' missed, and its events can arrive among the existing files.
     ''' </summary>
     Public Sub Dispatch()
         Dim blinker As Integer = 0
@@ -113,6 +114,19 @@ Public Class FSWClass
                 ' Pauses briefly after each queued message.
                 System.Threading.Thread.Sleep(1)
 
+                FSWObj = New IO.FileSystemWatcher
+                With FSWObj
+                    .EnableRaisingEvents = False
+                    ' An empty filter watches every file name.
+                    .Filter = ""
+                    .Path = FSWpath
+                    .IncludeSubdirectories = False
+                    AddHandler .Created, AddressOf FSW_Created
+                    AddHandler .Renamed, AddressOf FSW_Renamed
+                    ' Only file-name changes are watched, so only Created and Renamed are handled.
+                    .NotifyFilter = IO.NotifyFilters.FileName
+                    .EnableRaisingEvents = True
+                End With
                 For Each fi1 As IO.FileInfo In finfo.GetFiles()
                     If (StrComp(fi1.Extension, ".ERROR", CompareMethod.Text) <> 0) And (StrComp(fi1.Extension, ".WRKTMP", CompareMethod.Text) <> 0) AndAlso _
                 (fi1.Attributes And IO.FileAttributes.Directory) <> IO.FileAttributes.Directory AndAlso _
@@ -136,19 +150,6 @@ Public Class FSWClass
                 poperator.FilePath = FSWpath
                 poperator.FileName = ""
                 poperator.FileExtension = ""
-                FSWObj = New IO.FileSystemWatcher
-                With FSWObj
-                    .EnableRaisingEvents = False
-                    ' An empty filter watches every file name.
-                    .Filter = ""
-                    .Path = FSWpath
-                    .IncludeSubdirectories = False
-                    AddHandler .Created, AddressOf FSW_Created
-                    AddHandler .Renamed, AddressOf FSW_Renamed
-                    ' Only file-name changes are watched, so only Created and Renamed are handled.
-                    .NotifyFilter = IO.NotifyFilters.FileName
-                    .EnableRaisingEvents = True
-                End With
                 Do While Not endthread
                     ' Setting endthread takes effect within about 2 seconds.
                     System.Threading.Thread.Sleep(1999)

@@ -798,6 +798,7 @@ Public Class Form2
         End If
         Dim ix As Integer = -1
         If e.KeyCode = Keys.Insert Then
+            SpecNameCBox2.Text = fs
             If SpecNameCBox2.Items.Contains(fs) Then
                 addoutfolder(True)
             Else

@@ -13,14 +13,11 @@ Module Reg
         Try
             If f_folder.Length > 0 Then
                 rkey = Microsoft.Win32.Registry.CurrentUser. _
-                    CreateSubKey("SOFTWARE"). _
-                    CreateSubKey(CompanyName). _
-                    CreateSubKey("FileCopyFormatter"). _
-                    CreateSubKey(f_folder)
+                    CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter\" & f_folder)
 
             Else
                 rkey = Microsoft.Win32.Registry.CurrentUser. _
-                CreateSubKey("SOFTWARE").CreateSubKey(CompanyName).CreateSubKey("FileCopyFormatter")
+                CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter")
             End If
 
             GetKey = rkey.GetValue(f_parm, DefVal)
@@ -39,25 +36,23 @@ Module Reg
     Public Sub SaveKey(ByVal f_folder As String, _
                        ByVal f_parm As String, _
                        ByVal f_value As String)
-        Dim rkey As Microsoft.Win32.RegistryKey
+        Dim rkey As Microsoft.Win32.RegistryKey = Nothing
 
         Try
             If f_folder.Length > 0 Then     'note: keys that are in folder parm are 
                 rkey = Microsoft.Win32.Registry.CurrentUser. _
-                    CreateSubKey("SOFTWARE"). _
-                    CreateSubKey(CompanyName). _
-                    CreateSubKey("FileCopyFormatter"). _
-                    CreateSubKey(f_folder)
+                    CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter\" & f_folder)
 
             Else
                 rkey = Microsoft.Win32.Registry.CurrentUser. _
-                CreateSubKey("SOFTWARE").CreateSubKey(CompanyName).CreateSubKey("FileCopyFormatter")
+                CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter")
             End If
 
             rkey.SetValue(f_parm, f_value)
-            rkey.Close()
         Catch ex As Exception
             err_regstr = ex.Message.ToString()
+        Finally
+            If Not rkey Is Nothing Then rkey.Close()
         End Try
 
     End Sub
@@ -66,17 +61,16 @@ Module Reg
     ''' and only sets err_regstr.
     ''' </summary>
     Public Sub RemoveKeyFolder(ByVal f_folder As String)
-        Dim rkey As Microsoft.Win32.RegistryKey
+        Dim rkey As Microsoft.Win32.RegistryKey = Nothing
 
         Try
             rkey = Microsoft.Win32.Registry.CurrentUser. _
-                    CreateSubKey("SOFTWARE"). _
-                    CreateSubKey(CompanyName). _
-                    CreateSubKey("FileCopyFormatter")
+                    CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter")
             rkey.DeleteSubKeyTree(f_folder)
-            rkey.Close()
         Catch ex As Exception
             err_regstr = ex.Message.ToString()
+        Finally
+            If Not rkey Is Nothing Then rkey.Close()
         End Try
     End Sub
 
