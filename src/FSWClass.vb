@@ -26,7 +26,7 @@ Public Class FSWClass
             Dim poperator As FileNameQueMsg
             poperator = New FileNameQueMsg
             poperator.Minx = Me.MyIndex
-            poperator.Mtyp = 12  'event
+            poperator.Mtyp = FSWcr  'event
             poperator.FilePath = minfof.DirectoryName
             ' The name is stored without its extension: REPORT.TXT gives "REPORT" and ".TXT". A
             ' name with no extension keeps the whole name and an empty extension.
@@ -51,7 +51,7 @@ Public Class FSWClass
             Dim poperator As FileNameQueMsg
             poperator = New FileNameQueMsg
             poperator.Minx = Me.MyIndex
-            poperator.Mtyp = 13 'event
+            poperator.Mtyp = FSWrn 'event
             poperator.FilePath = minfof.DirectoryName
             poperator.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
             poperator.FileExtension = minfof.Extension
@@ -74,7 +74,7 @@ Public Class FSWClass
                 Dim poperator As FileNameQueMsg
                 poperator = New FileNameQueMsg
                 poperator.Minx = Me.MyIndex
-                poperator.Mtyp = 14  'event
+                poperator.Mtyp = FSWcg  'event
                 poperator.FilePath = minfof.DirectoryName
                 poperator.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
                 poperator.FileExtension = minfof.Extension
@@ -101,7 +101,7 @@ Public Class FSWClass
         Dim poperator As FileNameQueMsg
         poperator = New FileNameQueMsg
         poperator.Minx = Me.MyIndex
-        poperator.Mtyp = 17  'dbg
+        poperator.Mtyp = FSWmsg  'dbg
         poperator.FilePath = FSWpath
         poperator.FileName = ""
         poperator.FileExtension = ""
@@ -136,7 +136,7 @@ Public Class FSWClass
                 (fi1.Attributes And IO.FileAttributes.Encrypted) <> IO.FileAttributes.Encrypted AndAlso _
                 (fi1.Attributes And IO.FileAttributes.Archive) = IO.FileAttributes.Archive Then
                         poperator.Minx = Me.MyIndex
-                        poperator.Mtyp = 11 'existing file
+                        poperator.Mtyp = FSWin 'existing file
                         poperator.FilePath = fi1.DirectoryName
                         poperator.FileName = Mid(fi1.Name, 1, fi1.Name.Length - fi1.Extension.Length)
                         poperator.FileExtension = fi1.Extension
@@ -146,7 +146,7 @@ Public Class FSWClass
                 Next fi1
                 ' Resets the message to path level for the end messages that follow.
                 poperator.Minx = Me.MyIndex
-                poperator.Mtyp = 17  'dbg
+                poperator.Mtyp = FSWmsg  'dbg
                 poperator.FilePath = FSWpath
                 poperator.FileName = ""
                 poperator.FileExtension = ""
@@ -160,7 +160,7 @@ Public Class FSWClass
                         finfo = New IO.DirectoryInfo(FSWpath)
                         If Not finfo.Exists Then
                             poperator.Minx = Me.MyIndex
-                            poperator.Mtyp = 18 'terminate
+                            poperator.Mtyp = FSWwrn 'terminate
                             poperator.FileName = "..END Closed Exists=False"   'search string
                             FileNameQue.Enqueue(poperator)
                             ' After a vanished-folder message the loop ends and the "..END Thread
@@ -172,19 +172,19 @@ Public Class FSWClass
                 Loop
                 FSWObj.EnableRaisingEvents = False
                 poperator.Minx = Me.MyIndex
-                poperator.Mtyp = 18 'terminate
+                poperator.Mtyp = FSWwrn 'terminate
                 poperator.FileName = "..END Thread Cmd"   'search string
                 FileNameQue.Enqueue(poperator)
             Else
                 poperator.Minx = Me.MyIndex
-                poperator.Mtyp = 18 'terminate
+                poperator.Mtyp = FSWwrn 'terminate
                 poperator.FileName = "..END Initially Exists=False"   'search string
                 FileNameQue.Enqueue(poperator)
             End If
         Catch ex As Exception
             ' Any exception ends the scan with type 19 and carries the message in FileExtension.
             poperator.Minx = Me.MyIndex
-            poperator.Mtyp = 19 'if an error
+            poperator.Mtyp = FSWerr 'if an error
             poperator.FilePath = FSWpath
             poperator.FileName = "..ERROR Trap "   'error string
             poperator.FileExtension = ex.Message.ToString  'error message

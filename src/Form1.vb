@@ -82,7 +82,7 @@ Public Class Form1
         watchindx = 0
         work = New FileNameQueMsg
         work.Minx = 0
-        work.Mtyp = 17
+        work.Mtyp = FSWmsg
         work.FilePath = "Auto-Watch Input Folder="
         If Not infoldertable Is Nothing Then
             If infoldertable.Rows.Count > 0 Then
@@ -389,14 +389,14 @@ Public Class Form1
         ' read back from ManualFSpec and ManualFSpecOutFolders after the dialog closes.
         folder2.folderTyp = 0
         folder2.infoldertxt = selected_file
-        folder2.infolderID = "*MANUAL*"
+        folder2.infolderID = MANUALinfolder
         folder2.ShowDialog()
         If ManualFSpec.FS_spec Is Nothing Then
             MsgBox("No File Spec Selected")
         ElseIf ManualFSpec.FS_spec.Length > 0 Then
             Dim work As New FileNameQueMsg
             work.Minx = 0
-            work.Mtyp = 7
+            work.Mtyp = MANmsg
             work.FilePath = "Selected File Spec="
             work.FileName = ManualFSpec.FS_spec
             If ManualFSpecOutFolders Is Nothing Then
@@ -434,7 +434,7 @@ Public Class Form1
                 SelFilLBL.Text = selected_file
                 Dim work As New FileNameQueMsg
                 work.Minx = 0
-                work.Mtyp = 7
+                work.Mtyp = MANmsg
                 work.FilePath = "Selected File="
                 work.FileName = selected_file
                 If ManualFSpec.FS_spec Is Nothing Then
@@ -573,7 +573,7 @@ Public Class Form1
                 End If
                 msgx = New FileNameQueMsg
                 msgx.Minx = 0
-                msgx.Mtyp = 7
+                msgx.Mtyp = MANmsg
                 msgx.FilePath = "start task for user file="
                 msgx.FileName = selected_file
                 msgx.FileExtension = "using file spec= " & ManualFSpec.FS_spec
@@ -582,7 +582,7 @@ Public Class Form1
                 ' the whole manual task start on slot 0.
                 SyncLock tmrMutx
                     ' ********************************************************************************************************************************************************
-                    TSK_dofile(0, "*MANUAL*", ManualFSpec.FS_reformat, ManualIFspec.IF_processaction, selected_file, outfilebase & infileext, ManualFSpec)
+                    TSK_dofile(0, MANUALinfolder, ManualFSpec.FS_reformat, ManualIFspec.IF_processaction, selected_file, outfilebase & infileext, ManualFSpec)
                     ' ********************************************************************************************************************************************************
                 End SyncLock
                 RB0.Checked = True
@@ -805,31 +805,31 @@ Public Class Form1
             DQueMsg = CType(FileNameQue.Dequeue, FileNameQueMsg)
             msg = "> " & DQueMsg.FilePath & "  " & DQueMsg.FileName & "  " & DQueMsg.FileExtension
             Select Case DQueMsg.Mtyp
-                Case 7
+                Case MANmsg
                     ListView1.Items.Insert(0, dstr & " Manual MSG" & msg)
                     ListView1.Items(0).BackColor = Color.LightPink
 
-                Case 8
+                Case MANwrn
                     ListView1.Items.Insert(0, dstr & " Manual WRN" & msg)
                     ListView1.Items(0).BackColor = Color.Yellow
 
-                Case 9
+                Case MANerr
                     ListView1.Items.Insert(0, dstr & " Manual ERR" & msg)
                     ListView1.Items(0).ForeColor = Color.Yellow
                     ListView1.Items(0).BackColor = Color.OrangeRed
 
                 ' Type 17 and 27 messages appear only when their debug checkbox is ticked.
                 ' Warnings and errors are always shown.
-                Case 17
+                Case FSWmsg
                     If DBGwatchCB.Checked Then
                         ListView1.Items.Insert(0, dstr & " FolderWatch MSG" & msg)
                         ListView1.Items(0).BackColor = Color.Cyan
                     End If
-                Case 18
+                Case FSWwrn
                     ListView1.Items.Insert(0, dstr & " FolderWatch WRN" & msg)
                     ListView1.Items(0).BackColor = Color.Yellow
 
-                Case 19
+                Case FSWerr
                     ListView1.Items.Insert(0, dstr & " FolderWatch ERR" & msg)
                     ListView1.Items(0).ForeColor = Color.Yellow
                     ListView1.Items(0).BackColor = Color.OrangeRed
@@ -839,7 +839,7 @@ Public Class Form1
                 ' debug checkboxes control logging only, not whether the event is queued. Type 11,
                 ' a file found when its watch starts, is listed and queued only when Process
                 ' Current Files on Start is set.
-                Case 11
+                Case FSWin
                     If DQueMsg.Minx >= 0 And terminate = False And ProcessCurrentFilesOnStart Then
                         If DBGstartCB.Checked Then
                             ListView1.Items.Insert(0, dstr & " File LST(" & DQueMsg.Minx & ")" & msg)
@@ -847,7 +847,7 @@ Public Class Form1
                         TaskFileNameQue.Enqueue(DQueMsg)
                     End If
 
-                Case 12
+                Case FSWcr
                     If DQueMsg.Minx >= 0 And terminate = False Then
                         If DBGfilesCB.Checked Then
                             ListView1.Items.Insert(0, dstr & " File NEW(" & DQueMsg.Minx & ")" & msg)
@@ -855,7 +855,7 @@ Public Class Form1
                         TaskFileNameQue.Enqueue(DQueMsg)
                     End If
 
-                Case 13
+                Case FSWrn
                     If DQueMsg.Minx >= 0 And terminate = False Then
                         If DBGfilesCB.Checked Then
                             ListView1.Items.Insert(0, dstr & " File REN(" & DQueMsg.Minx & ")" & msg)
@@ -863,7 +863,7 @@ Public Class Form1
                         TaskFileNameQue.Enqueue(DQueMsg)
                     End If
 
-                Case 14
+                Case FSWcg
                     If DQueMsg.Minx >= 0 And terminate = False Then
                         If DBGfilesCB.Checked Then
                             ListView1.Items.Insert(0, dstr & " File CHG(" & DQueMsg.Minx & ")" & msg)
@@ -871,16 +871,16 @@ Public Class Form1
                         TaskFileNameQue.Enqueue(DQueMsg)
                     End If
 
-                Case 27
+                Case TSKmsg
                     If DBGtaskCB.Checked Then
                         ListView1.Items.Insert(0, dstr & " Task MSG" & msg)
                         ListView1.Items(0).BackColor = Color.Wheat
                     End If
-                Case 28
+                Case TSKwrn
                     ListView1.Items.Insert(0, dstr & " Task WRN" & msg)
                     ListView1.Items(0).BackColor = Color.Yellow
 
-                Case 29
+                Case TSKerr
                     ListView1.Items.Insert(0, dstr & " Task ERR" & msg)
                     ListView1.Items(0).ForeColor = Color.Yellow
                     ListView1.Items(0).BackColor = Color.OrangeRed

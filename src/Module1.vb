@@ -16,9 +16,9 @@ Public Module Module1
     Public Const MANwrn = 8
     Public Const MANerr = 9
     Public Const FSWin = 11 'folder watch thread input msg
-    Public Const FSWcr = 12 '(a carriage return => ascii 13
-    Public Const FSWrn = 13 'ascii linefeed => ascii 10)
-    Public Const FSWcg = 14
+    Public Const FSWcr = 12 'file created
+    Public Const FSWrn = 13 'file renamed
+    Public Const FSWcg = 14 'file changed
     Public Const FSWmsg = 17   'since folder watch previously used 11 - 14 and 17-19 for reformatter messages we will retain those #
     Public Const FSWwrn = 18
     Public Const FSWerr = 19

@@ -36,7 +36,7 @@ Public Class TaskClass
         FmtInPtr(TSKindex) = 0
         FmtOutFile(TSKindex) = ""
         TskFile.Minx = 0
-        TskFile.Mtyp = 27
+        TskFile.Mtyp = TSKmsg
         TskFile.FilePath = Me.inpathfilename
         TskFile.FileName = ""
         TskFile.FileExtension = ""
@@ -46,7 +46,7 @@ Public Class TaskClass
         If f_input.Exists = False Then
 
             TskFile.Minx = 0
-            TskFile.Mtyp = 29
+            TskFile.Mtyp = TSKerr
             TskFile.FilePath = Me.inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") file does NOT exist"
             TskFile.FileExtension = ""
@@ -123,7 +123,7 @@ availcheck:
         End If
 
         TskFile.Minx = 0
-        TskFile.Mtyp = 27
+        TskFile.Mtyp = TSKmsg
         TskFile.FilePath = inpathfilename
         ' Requeueing puts the task's entry back on TaskFileNameQue, and both branches that do so
         ' also count it in FmtStatREQ.
@@ -174,7 +174,7 @@ taskdone:
             ' A text comparison makes the check case-insensitive, matching Windows paths.
             If StrComp(Me.inpathfilename, Me.outpathfilename, CompareMethod.Text) = 0 Then
                 TskFile.Minx = 0
-                TskFile.Mtyp = 29
+                TskFile.Mtyp = TSKerr
                 TskFile.FilePath = inpathfilename
                 TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") copy file source equals destination"
                 TskFile.FileExtension = ""
@@ -195,7 +195,7 @@ tryop:
             Do
                 If cnt > 0 Then
                     TskFile.Minx = 0
-                    TskFile.Mtyp = 28
+                    TskFile.Mtyp = TSKwrn
                     TskFile.FilePath = Me.inpathfilename
                     TskFile.FileName = "WRN: TASK(" + CStr(Me.TSKindex) + ") copy fail - retry(" + CStr(cnt) + ")"
                     TskFile.FileExtension = errstr
@@ -244,7 +244,7 @@ tryop:
 
             If cnt > 7 Then
                 TskFile.Minx = 0
-                TskFile.Mtyp = 29
+                TskFile.Mtyp = TSKerr
                 TskFile.FilePath = Me.inpathfilename
                 TskFile.FileExtension = errstr
                 ' This matches the wording of the sharing-violation exception message, so it
@@ -263,7 +263,7 @@ tryop:
 
             If Not f_output.Exists Then
                 TskFile.Minx = 0
-                TskFile.Mtyp = 29
+                TskFile.Mtyp = TSKerr
                 TskFile.FilePath = inpathfilename
                 TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") copy file was not copied, does not exist"
                 TskFile.FileExtension = outpathfilename
@@ -279,7 +279,7 @@ tryop:
             Return 0
         Catch ex As Exception
             TskFile.Minx = 0
-            TskFile.Mtyp = 29
+            TskFile.Mtyp = TSKerr
             TskFile.FilePath = Me.inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") copy file trap"
             TskFile.FileExtension = ex.Message.ToString
@@ -322,7 +322,7 @@ move2error:
 
         If f_input.Length <= 0 Then
             TskFile.Minx = 0
-            TskFile.Mtyp = 29
+            TskFile.Mtyp = TSKerr
             TskFile.FilePath = inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") file is zero bytes"
             TskFile.FileExtension = ""
@@ -332,7 +332,7 @@ move2error:
         ' Formatting needs either a delimiter flag or a positive record size.
         If incr = 0 And inrecsz <= 0 Then
             TskFile.Minx = 0
-            TskFile.Mtyp = 29
+            TskFile.Mtyp = TSKerr
             TskFile.FilePath = inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") input file - record size=0 and no delimiters"
             TskFile.FileExtension = ""
@@ -353,7 +353,7 @@ move2error:
             Do
                 If err > 0 Then
                     TskFile.Minx = 0
-                    TskFile.Mtyp = 28
+                    TskFile.Mtyp = TSKwrn
                     TskFile.FilePath = Me.inpathfilename
                     TskFile.FileName = "WRN: TASK(" + CStr(Me.TSKindex) + ") open file fail - retry(" + CStr(err) + ")"
                     TskFile.FileExtension = errstr
@@ -387,7 +387,7 @@ move2error:
 
             If err > 7 Then
                 TskFile.Minx = 0
-                TskFile.Mtyp = 29
+                TskFile.Mtyp = TSKerr
                 TskFile.FilePath = Me.inpathfilename
                 TskFile.FileExtension = errstr
                 If InStr(errstr, " used by another ", CompareMethod.Text) > 0 Then
@@ -427,7 +427,7 @@ move2error:
             If incr = 1 Then
                 If fl1inbuf.Length = chksz Then
                     TskFile.Minx = 0
-                    TskFile.Mtyp = 29
+                    TskFile.Mtyp = TSKerr
                     TskFile.FilePath = inpathfilename
                     TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") input file delimiter specified but not found"
                     TskFile.FileExtension = ""
@@ -438,7 +438,7 @@ move2error:
                 ' Without the delimiter flag, any line break in the sample is rejected.
                 If fl1inbuf.Length < chksz Then
                     TskFile.Minx = 0
-                    TskFile.Mtyp = 29
+                    TskFile.Mtyp = TSKerr
                     TskFile.FilePath = inpathfilename
                     TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") input file delimiter found but not specified"
                     TskFile.FileExtension = ""
@@ -540,7 +540,7 @@ move2error:
                 f_output.Delete()
             Else
                 TskFile.Minx = 0
-                TskFile.Mtyp = 29
+                TskFile.Mtyp = TSKerr
                 TskFile.FilePath = Me.inpathfilename
                 TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") formatted file does NOT exist for additional folder copies"
                 TskFile.FileExtension = wrkFile
@@ -551,7 +551,7 @@ move2error:
             Return rtn
         Catch ex As Exception
             TskFile.Minx = 0
-            TskFile.Mtyp = 29
+            TskFile.Mtyp = TSKerr
             TskFile.FilePath = Me.inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") format file trap"
             TskFile.FileExtension = ex.Message.ToString
