@@ -46,7 +46,7 @@ Public Class FCF_accessDB
                 DbConn.Open()
                 DbConn.Close()
             Catch e As Exception
-                exceptionmessage = "OpenDB: " & e.Message.ToString & " ConnectionString=" & dbcmd
+                exceptionmessage = "OpenDB: " & e.Message & " ConnectionString=" & dbcmd
                 OpenDB = -1
             End Try
         End SyncLock
@@ -84,7 +84,7 @@ Public Class FCF_accessDB
 
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "InFolderAdd: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "InFolderAdd: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             ' Close runs after both success and a caught OleDbException, so the next call can Open
@@ -138,7 +138,7 @@ Public Class FCF_accessDB
 
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "InFolderMod: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "InFolderMod: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -202,7 +202,7 @@ Public Class FCF_accessDB
                 InFolderFind = E_Dt.Rows.Count
             Catch e As Exception
 
-                exceptionmessage = "InFolderFind: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "InFolderFind: " & e.Message & " CMD=" & sqlstr
                 InFolderFind = -1
 
             End Try
@@ -233,7 +233,7 @@ Public Class FCF_accessDB
                 ' Rows deleted. 0 is not an error; it means no row had this folder.
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "InFolderDelete: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "InFolderDelete: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -294,7 +294,7 @@ Public Class FCF_accessDB
 
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "FileSpecAdd: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecAdd: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -352,7 +352,7 @@ Public Class FCF_accessDB
 
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "FileSpecMod: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecMod: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -384,7 +384,7 @@ Public Class FCF_accessDB
                 Dbcommand.Connection = DbConn
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "FileSpecDeleteByInFolderFileSpec: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecDeleteByInFolderFileSpec: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -414,7 +414,7 @@ Public Class FCF_accessDB
                 Dbcommand.Connection = DbConn
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "FileSpecDeleteAllByInFolder: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecDeleteAllByInFolder: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -480,7 +480,7 @@ Public Class FCF_accessDB
                 FileSpecFind = E_Dt.Rows.Count
             Catch e As Exception
 
-                exceptionmessage = "FileSpecFind: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecFind: " & e.Message & " CMD=" & sqlstr
                 FileSpecFind = -1
 
             End Try
@@ -511,7 +511,7 @@ Public Class FCF_accessDB
                 E_Dt = myDs.Tables(0)
                 FileSpecFindAllByInFolder = E_Dt
             Catch e As OleDbException
-                exceptionmessage = "FileSpecFindAllByInFolder: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "FileSpecFindAllByInFolder: " & e.Message & " CMD=" & sqlstr
                 FileSpecFindAllByInFolder = Nothing
             End Try
         End SyncLock
@@ -546,7 +546,7 @@ Public Class FCF_accessDB
 
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "OutFolderAdd: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderAdd: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -575,7 +575,7 @@ Public Class FCF_accessDB
                 Dbcommand.Connection = DbConn
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "OutFolderDeleteByFolderOwner: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderDeleteByFolderOwner: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -606,7 +606,7 @@ Public Class FCF_accessDB
                 Dbcommand.Connection = DbConn
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "OutFolderDeleteByFolderOwnerOutfolder: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderDeleteByFolderOwnerOutfolder: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -636,7 +636,7 @@ Public Class FCF_accessDB
                 Dbcommand.Connection = DbConn
                 Ent_count = Dbcommand.ExecuteNonQuery()
             Catch e As OleDbException
-                exceptionmessage = "OutFolderDeleteByFolderOwner: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderDeleteByFolderOwner: " & e.Message & " CMD=" & sqlstr
                 Ent_count = -1
             End Try
             If DbConn.State <> ConnectionState.Closed Then DbConn.Close()
@@ -669,7 +669,7 @@ Public Class FCF_accessDB
                 E_Dt = myDs.Tables(0)
                 OutFolderFindAllByFolderOwner = E_Dt
             Catch e As OleDbException
-                exceptionmessage = "OutFolderFindAllByFolderOwner: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderFindAllByFolderOwner: " & e.Message & " CMD=" & sqlstr
                 OutFolderFindAllByFolderOwner = Nothing
             End Try
         End SyncLock
@@ -716,7 +716,7 @@ Public Class FCF_accessDB
                 OutFolderFindByFolderOwnerOutFolder = E_Dt.Rows.Count
             Catch e As Exception
 
-                exceptionmessage = "OutFolderFindByFolderOwnerOutfolder: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "OutFolderFindByFolderOwnerOutfolder: " & e.Message & " CMD=" & sqlstr
                 OutFolderFindByFolderOwnerOutFolder = -1
 
             End Try
@@ -758,7 +758,7 @@ Public Class FCF_accessDB
                 GetAllTableEntries = E_Dt
             Catch e As OleDbException
 
-                exceptionmessage = "GetAllTableEntries: " & e.Message.ToString & " CMD=" & sqlstr
+                exceptionmessage = "GetAllTableEntries: " & e.Message & " CMD=" & sqlstr
                 GetAllTableEntries = Nothing
 
             End Try

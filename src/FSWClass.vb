@@ -187,7 +187,7 @@ Public Class FSWClass
             poperator.Mtyp = FSWerr 'if an error
             poperator.FilePath = FSWpath
             poperator.FileName = "..ERROR Trap "   'error string
-            poperator.FileExtension = ex.Message.ToString  'error message
+            poperator.FileExtension = ex.Message  'error message
             FileNameQue.Enqueue(poperator)
         End Try
         ' The watcher is released on every path out, and errors while releasing it are ignored.

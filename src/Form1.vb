@@ -518,7 +518,7 @@ Public Class Form1
                 ' day of the month.
                 If ManualFSpec.FS_append < 3 And StrComp(ManualFSpec.FS_name23mod, "231", vbTextCompare) = 0 Then
                     If mfile.Length > 0 Then
-                        offout = mfile.Split(CChar("."))
+                        offout = mfile.Split("."c)
                         offlen = offout.Length
                         offin = 0
                         If offlen > 0 Then
@@ -555,9 +555,7 @@ Public Class Form1
                         outfilebase = outfilebase & "."
                         outfilebase = outfilebase & ManualFSpec.FS_appendtext
                     ElseIf ManualFSpec.FS_append = 2 Then
-                        Dim tempout As String
-                        tempout = ManualFSpec.FS_appendtext & "." & outfilebase
-                        outfilebase = tempout
+                        outfilebase = ManualFSpec.FS_appendtext & "." & outfilebase
                     ElseIf ManualFSpec.FS_append = 3 Then
                         outfilebase = ManualFSpec.FS_appendtext
                     End If

@@ -163,7 +163,7 @@ Public Class Form2
                 IF_parm.IF_append = 0 ' 0=dont 1=back 2=front 3=all
                 IF_parm.IF_appendtext = "" ' 1-32 chars
                 IF_parm.IF_appenddate = 0 ' 0=dont 1=do
-                IF_parm.IF_name23mod = CStr(0)
+                IF_parm.IF_name23mod = "0"
                 IF_parm.IF_xtrastr1 = ""
                 IF_parm.IF_xtrastr2 = ""
                 num = filcpyDB.InFolderAdd(IF_parm)
@@ -353,10 +353,10 @@ Public Class Form2
         InRcdSzTB.Text = Trim(InRcdSzTB.Text)
         OutRcdSzTB.Text = Trim(OutRcdSzTB.Text)
         If InRcdSzTB.Text.Length = 0 Then
-            InRcdSzTB.Text = CStr(0)
+            InRcdSzTB.Text = "0"
         End If
         If OutRcdSzTB.Text.Length = 0 Then
-            OutRcdSzTB.Text = CStr(0)
+            OutRcdSzTB.Text = "0"
         End If
         If IsNumeric(InRcdSzTB.Text) = False Then
             MsgBox("ERROR: Input record size must be numeric", 0)
@@ -737,9 +737,9 @@ Public Class Form2
             If OutFolderBrowserDLG.SelectedPath.Length > 0 Then
                 ' Upper-cased so the duplicate check and later deletes, which also upper-case,
                 ' compare alike.
-                OutFolderBrowserDLG.SelectedPath = UCase(OutFolderBrowserDLG.SelectedPath.ToString)
+                OutFolderBrowserDLG.SelectedPath = UCase(OutFolderBrowserDLG.SelectedPath)
                 If SpecOutFolderCBox.Items.Contains(OutFolderBrowserDLG.SelectedPath) Then
-                    MsgBox("Folder " & OutFolderBrowserDLG.SelectedPath.ToString & " is already a member of the File Spec " & SpecNameCBox2.Text & " output folder list")
+                    MsgBox("Folder " & OutFolderBrowserDLG.SelectedPath & " is already a member of the File Spec " & SpecNameCBox2.Text & " output folder list")
                     SpecOutFolderCBox.Text = ""
                     Exit Sub
                 End If
@@ -747,7 +747,7 @@ Public Class Form2
                     Dim OutF As DB_defines.OutFolderDef
                     OutF.OF_folder = infolderID
                     OutF.OF_owner = SpecNameCBox2.Text
-                    OutF.OF_outfolder = OutFolderBrowserDLG.SelectedPath.ToString
+                    OutF.OF_outfolder = OutFolderBrowserDLG.SelectedPath
                     OutF.OF_xtrastr1 = ""
                     OutF.OF_xtrastr2 = ""
                     Dim num As Integer = filcpyDB.OutFolderAdd(OutF)
@@ -755,13 +755,13 @@ Public Class Form2
                         SpecOutFolderCBox.Text = ""
                         MsgBox(filcpyDB.GetLastExceptionMsg(), 0, "ERROR")
                     Else
-                        SpecOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath.ToString
-                        SpecOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath.ToString)
+                        SpecOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath
+                        SpecOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath)
                         MsgBox("Out Folder " & OutF.OF_outfolder & " Added to Database", vbOKOnly, "Notice: Add OK")
                     End If
                 Else
-                    SpecOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath.ToString
-                    SpecOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath.ToString)
+                    SpecOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath
+                    SpecOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath)
                 End If
             End If
         End If
@@ -901,21 +901,21 @@ Public Class Form2
         OutFolderBrowserDLG.SelectedPath = ""
         If OutFolderBrowserDLG.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If OutFolderBrowserDLG.SelectedPath.Length > 0 Then
-                OutFolderBrowserDLG.SelectedPath = UCase(OutFolderBrowserDLG.SelectedPath.ToString)
+                OutFolderBrowserDLG.SelectedPath = UCase(OutFolderBrowserDLG.SelectedPath)
                 ' The test is a case-insensitive substring match anywhere in the path. For
                 ' example, D:\DATA\WINDOWS_OLD is refused as well as C:\WINDOWS.
                 If InStr(OutFolderBrowserDLG.SelectedPath, "\WINDOWS", vbTextCompare) > 0 Then
-                    MsgBox("OUTPUT folder " & OutFolderBrowserDLG.SelectedPath.ToString & " can not be added for your own safety")
+                    MsgBox("OUTPUT folder " & OutFolderBrowserDLG.SelectedPath & " can not be added for your own safety")
                     InFolderOutFolderCBox.Text = ""
                     Exit Sub
                 End If
                 If InStr(OutFolderBrowserDLG.SelectedPath, "\PROGRAM FILES", vbTextCompare) > 0 Then
-                    MsgBox("OUTPUT folder " & OutFolderBrowserDLG.SelectedPath.ToString & " can not be added for your own safety")
+                    MsgBox("OUTPUT folder " & OutFolderBrowserDLG.SelectedPath & " can not be added for your own safety")
                     InFolderOutFolderCBox.Text = ""
                     Exit Sub
                 End If
                 If InFolderOutFolderCBox.Items.Contains(OutFolderBrowserDLG.SelectedPath) Then
-                    MsgBox("OUTPUT Folder " & OutFolderBrowserDLG.SelectedPath.ToString & " is already a member of the File Spec NOT Found output folder list")
+                    MsgBox("OUTPUT Folder " & OutFolderBrowserDLG.SelectedPath & " is already a member of the File Spec NOT Found output folder list")
                     InFolderOutFolderCBox.Text = ""
                     Exit Sub
                 End If
@@ -923,7 +923,7 @@ Public Class Form2
                 OutF.OF_folder = infolderID
                 ' Owner equal to the folder ID marks this as a no-spec-found output folder.
                 OutF.OF_owner = infolderID
-                OutF.OF_outfolder = OutFolderBrowserDLG.SelectedPath.ToString
+                OutF.OF_outfolder = OutFolderBrowserDLG.SelectedPath
                 OutF.OF_xtrastr1 = ""
                 OutF.OF_xtrastr2 = ""
                 Dim num As Integer = filcpyDB.OutFolderAdd(OutF)
@@ -931,8 +931,8 @@ Public Class Form2
                     InFolderOutFolderCBox.Text = ""
                     MsgBox(filcpyDB.GetLastExceptionMsg(), 0, "ERROR")
                 Else
-                    InFolderOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath.ToString
-                    InFolderOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath.ToString)
+                    InFolderOutFolderCBox.Text = OutFolderBrowserDLG.SelectedPath
+                    InFolderOutFolderCBox.Items.Insert(0, OutFolderBrowserDLG.SelectedPath)
                     MsgBox("Out Folder " & OutF.OF_outfolder & " Added to Database", vbOKOnly, "Notice: Add OK")
                 End If
             End If

@@ -79,7 +79,7 @@ Public Class Form3
             If ItmLstCB.Items.Count = 0 Then
                 MsgBox("No other input folders defined to copy to")
                 ' An empty target list answers Nothing and closes the dialog.
-                form3response = Nothing
+                Form3Response = Nothing
                 Me.Close()
             End If
         End If
@@ -93,21 +93,21 @@ Public Class Form3
         If FolderBrowserDLG.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If FolderBrowserDLG.SelectedPath.Length > 0 Then
                 ' Upper-cased to match Submit, because Items.Contains compares case-sensitively.
-                FolderBrowserDLG.SelectedPath = UCase(FolderBrowserDLG.SelectedPath.ToString)
+                FolderBrowserDLG.SelectedPath = UCase(FolderBrowserDLG.SelectedPath)
                 ' InStr matches anywhere in the path, so D:\DATA\WINDOWSOLD is rejected too.
                 If InStr(FolderBrowserDLG.SelectedPath, "\WINDOWS", CompareMethod.Text) > 0 Then
-                    MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath.ToString & " can not be added for your own safety")
+                    MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath & " can not be added for your own safety")
                     ItmLstCB.Text = ""
                 Else
                     If InStr(FolderBrowserDLG.SelectedPath, "\PROGRAM FILES", CompareMethod.Text) > 0 Then
-                        MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath.ToString & " can not be added for your own safety")
+                        MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath & " can not be added for your own safety")
                         ItmLstCB.Text = ""
                     Else
                         If ItmLstCB.Items.Contains(FolderBrowserDLG.SelectedPath) Then
-                            MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath.ToString & " is already a member of the INPUT folder list")
+                            MsgBox("INPUT folder " & FolderBrowserDLG.SelectedPath & " is already a member of the INPUT folder list")
                             ItmLstCB.Text = ""
                         Else
-                            ItmLstCB.Text = FolderBrowserDLG.SelectedPath.ToString
+                            ItmLstCB.Text = FolderBrowserDLG.SelectedPath
                         End If
                     End If
                 End If

@@ -96,7 +96,6 @@ Public Module Module1
     ''' </summary>
     Public Function FSW_dotask(ByVal taskindex As Integer, ByVal FSentry As FileSpecDef) As Integer
         Dim Qext As String = DQueMsg.FileExtension
-        Dim outext As String
         ' Now is read once so the day number and date stamp agree even if the call spans midnight.
         Dim Tnow As Date = Now
         Dim stmpary() As String
@@ -152,8 +151,7 @@ Public Module Module1
             If FSentry.FS_append = 1 Then   'suffix
                 outfname = outfname & "." & FSentry.FS_appendtext
             ElseIf FSentry.FS_append = 2 Then
-                Dim tmpfname As String = FSentry.FS_appendtext & "." & outfname
-                outfname = tmpfname
+                outfname = FSentry.FS_appendtext & "." & outfname
             ElseIf FSentry.FS_append = 3 Then
                 outfname = FSentry.FS_appendtext    'complete change of name
             End If
@@ -370,23 +368,20 @@ Public Module Module1
                         Return FSW_dotask(tskinx, FSW_foundFS(RW))
                     End If
                     'single character wildcard ?
-                    Dim tmpstr As String = fsp
                     Dim stmpary() As String
                     ' Example: AB?D.txt against abxd.txt splits to AB and D.txt and rebuilds
                     ' ABxD.txt, which matches because case is ignored.
-                    stmpary = tmpstr.Split("?"c)
+                    stmpary = fsp.Split("?"c)
                     Dim nary As Integer = stmpary.Length
                     Dim tmp2 As String
                     Dim xi As Integer
-                    Dim LenTmp2 As Integer
                     If nary > 1 Then
                         nary = nary - 1
                         tmp2 = ""
                         xi = 0
                         While xi < nary
                             tmp2 = tmp2 & stmpary(xi)
-                            LenTmp2 = tmp2.Length + 1
-                            tmp2 = tmp2 & Mid(fskey, LenTmp2, 1)
+                            tmp2 = tmp2 & Mid(fskey, tmp2.Length + 1, 1)
                             xi = xi + 1
                         End While
                         tmp2 = tmp2 & stmpary(xi)

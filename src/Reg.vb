@@ -23,7 +23,7 @@ Module Reg
             GetKey = rkey.GetValue(f_parm, DefVal)
             rkey.Close()
         Catch ex As Exception
-            err_regstr = ex.Message.ToString()
+            err_regstr = ex.Message
             GetKey = DefVal
         End Try
 
@@ -50,7 +50,7 @@ Module Reg
 
             rkey.SetValue(f_parm, f_value)
         Catch ex As Exception
-            err_regstr = ex.Message.ToString()
+            err_regstr = ex.Message
         Finally
             If Not rkey Is Nothing Then rkey.Close()
         End Try
@@ -68,7 +68,7 @@ Module Reg
                     CreateSubKey("SOFTWARE\" & CompanyName & "\FileCopyFormatter")
             rkey.DeleteSubKeyTree(f_folder)
         Catch ex As Exception
-            err_regstr = ex.Message.ToString()
+            err_regstr = ex.Message
         Finally
             If Not rkey Is Nothing Then rkey.Close()
         End Try
@@ -92,7 +92,7 @@ Module Reg
             End If
 
         Catch ex As Exception
-            err_regstr = ex.Message.ToString()
+            err_regstr = ex.Message
         End Try
         Return RtnCode
     End Function

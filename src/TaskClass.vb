@@ -230,7 +230,7 @@ tryop:
                     f_input.CopyTo(outpathfilename)
                     Exit Do
                 Catch exx As Exception
-                    errstr = exx.Message.ToString
+                    errstr = exx.Message
                 End Try
 
                 cnt = cnt + 1
@@ -282,7 +282,7 @@ tryop:
             TskFile.Mtyp = TSKerr
             TskFile.FilePath = Me.inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") copy file trap"
-            TskFile.FileExtension = ex.Message.ToString
+            TskFile.FileExtension = ex.Message
             'to display status message on the form
             FileNameQue.Enqueue(TskFile)
             GoTo move2error
@@ -379,7 +379,7 @@ move2error:
                     FileOpen(1, Me.inpathfilename, OpenMode.Binary, OpenAccess.Read, OpenShare.LockRead)
                     Exit Do
                 Catch exx As Exception
-                    errstr = exx.Message.ToString
+                    errstr = exx.Message
                 End Try
 
                 err = err + 1
@@ -554,7 +554,7 @@ move2error:
             TskFile.Mtyp = TSKerr
             TskFile.FilePath = Me.inpathfilename
             TskFile.FileName = "ERR: TASK(" + CStr(Me.TSKindex) + ") format file trap"
-            TskFile.FileExtension = ex.Message.ToString
+            TskFile.FileExtension = ex.Message
             'to display status message on the form
             FileNameQue.Enqueue(TskFile)
             GoTo move2error
