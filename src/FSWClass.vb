@@ -23,16 +23,16 @@ Public Class FSWClass
         (minfof.Attributes And IO.FileAttributes.Compressed) <> IO.FileAttributes.Compressed AndAlso _
         (minfof.Attributes And IO.FileAttributes.Encrypted) <> IO.FileAttributes.Encrypted AndAlso _
         (minfof.Attributes And IO.FileAttributes.Archive) = IO.FileAttributes.Archive Then
-            Dim poperator As FileNameQueMsg
-            poperator = New FileNameQueMsg
-            poperator.Minx = Me.MyIndex
-            poperator.Mtyp = FSWcr  'event
-            poperator.FilePath = minfof.DirectoryName
+            Dim emsg As FileNameQueMsg
+            emsg = New FileNameQueMsg
+            emsg.Minx = Me.MyIndex
+            emsg.Mtyp = FSWcr  'event
+            emsg.FilePath = minfof.DirectoryName
             ' The name is stored without its extension: REPORT.TXT gives "REPORT" and ".TXT". A
             ' name with no extension keeps the whole name and an empty extension.
-            poperator.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
-            poperator.FileExtension = minfof.Extension
-            FileNameQue.Enqueue(poperator)
+            emsg.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
+            emsg.FileExtension = minfof.Extension
+            FileNameQue.Enqueue(emsg)
         End If
 
     End Sub
@@ -48,14 +48,14 @@ Public Class FSWClass
         (minfof.Attributes And IO.FileAttributes.Compressed) <> IO.FileAttributes.Compressed AndAlso _
         (minfof.Attributes And IO.FileAttributes.Encrypted) <> IO.FileAttributes.Encrypted AndAlso _
         (minfof.Attributes And IO.FileAttributes.Archive) = IO.FileAttributes.Archive Then
-            Dim poperator As FileNameQueMsg
-            poperator = New FileNameQueMsg
-            poperator.Minx = Me.MyIndex
-            poperator.Mtyp = FSWrn 'event
-            poperator.FilePath = minfof.DirectoryName
-            poperator.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
-            poperator.FileExtension = minfof.Extension
-            FileNameQue.Enqueue(poperator)
+            Dim emsg As FileNameQueMsg
+            emsg = New FileNameQueMsg
+            emsg.Minx = Me.MyIndex
+            emsg.Mtyp = FSWrn 'event
+            emsg.FilePath = minfof.DirectoryName
+            emsg.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
+            emsg.FileExtension = minfof.Extension
+            FileNameQue.Enqueue(emsg)
         End If
 
     End Sub
@@ -71,19 +71,19 @@ Public Class FSWClass
         (minfof.Attributes And IO.FileAttributes.Encrypted) <> IO.FileAttributes.Encrypted AndAlso _
         (minfof.Attributes And IO.FileAttributes.Archive) = IO.FileAttributes.Archive Then
             Try
-                Dim poperator As FileNameQueMsg
-                poperator = New FileNameQueMsg
-                poperator.Minx = Me.MyIndex
-                poperator.Mtyp = FSWcg  'event
-                poperator.FilePath = minfof.DirectoryName
-                poperator.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
-                poperator.FileExtension = minfof.Extension
+                Dim emsg As FileNameQueMsg
+                emsg = New FileNameQueMsg
+                emsg.Minx = Me.MyIndex
+                emsg.Mtyp = FSWcg  'event
+                emsg.FilePath = minfof.DirectoryName
+                emsg.FileName = Mid(minfof.Name, 1, minfof.Name.Length - minfof.Extension.Length)
+                emsg.FileExtension = minfof.Extension
                 Dim strm1 As IO.FileStream
                 ' Opening and closing the file checks that it can be opened. If it cannot, the
                 ' exception is swallowed and nothing is queued.
                 strm1 = minfof.Open(IO.FileMode.Open)
                 strm1.Close()
-                FileNameQue.Enqueue(poperator)
+                FileNameQue.Enqueue(emsg)
             Catch ex As Exception
                 'do nothing
             End Try
@@ -98,19 +98,19 @@ Public Class FSWClass
     ''' </summary>
     Public Sub Dispatch()
         Dim blinker As Integer = 0
-        Dim poperator As FileNameQueMsg
-        poperator = New FileNameQueMsg
-        poperator.Minx = Me.MyIndex
-        poperator.Mtyp = FSWmsg  'dbg
-        poperator.FilePath = FSWpath
-        poperator.FileName = ""
-        poperator.FileExtension = ""
+        Dim emsg As FileNameQueMsg
+        emsg = New FileNameQueMsg
+        emsg.Minx = Me.MyIndex
+        emsg.Mtyp = FSWmsg  'dbg
+        emsg.FilePath = FSWpath
+        emsg.FileName = ""
+        emsg.FileExtension = ""
         Try
             Dim finfo As IO.DirectoryInfo
             finfo = New IO.DirectoryInfo(FSWpath)
             If finfo.Exists Then
-                poperator.FileName = "..START"
-                FileNameQue.Enqueue(poperator)
+                emsg.FileName = "..START"
+                FileNameQue.Enqueue(emsg)
                 ' Pauses briefly after each queued message.
                 System.Threading.Thread.Sleep(1)
 
@@ -135,21 +135,21 @@ Public Class FSWClass
                 (fi1.Attributes And IO.FileAttributes.Compressed) <> IO.FileAttributes.Compressed AndAlso _
                 (fi1.Attributes And IO.FileAttributes.Encrypted) <> IO.FileAttributes.Encrypted AndAlso _
                 (fi1.Attributes And IO.FileAttributes.Archive) = IO.FileAttributes.Archive Then
-                        poperator.Minx = Me.MyIndex
-                        poperator.Mtyp = FSWin 'existing file
-                        poperator.FilePath = fi1.DirectoryName
-                        poperator.FileName = Mid(fi1.Name, 1, fi1.Name.Length - fi1.Extension.Length)
-                        poperator.FileExtension = fi1.Extension
-                        FileNameQue.Enqueue(poperator)
+                        emsg.Minx = Me.MyIndex
+                        emsg.Mtyp = FSWin 'existing file
+                        emsg.FilePath = fi1.DirectoryName
+                        emsg.FileName = Mid(fi1.Name, 1, fi1.Name.Length - fi1.Extension.Length)
+                        emsg.FileExtension = fi1.Extension
+                        FileNameQue.Enqueue(emsg)
                         System.Threading.Thread.Sleep(1)
                     End If
                 Next fi1
                 ' Resets the message to path level for the end messages that follow.
-                poperator.Minx = Me.MyIndex
-                poperator.Mtyp = FSWmsg  'dbg
-                poperator.FilePath = FSWpath
-                poperator.FileName = ""
-                poperator.FileExtension = ""
+                emsg.Minx = Me.MyIndex
+                emsg.Mtyp = FSWmsg  'dbg
+                emsg.FilePath = FSWpath
+                emsg.FileName = ""
+                emsg.FileExtension = ""
                 Do While Not endthread
                     ' Setting endthread takes effect within about 2 seconds.
                     System.Threading.Thread.Sleep(1999)
@@ -159,10 +159,10 @@ Public Class FSWClass
                         blinker = 0
                         finfo = New IO.DirectoryInfo(FSWpath)
                         If Not finfo.Exists Then
-                            poperator.Minx = Me.MyIndex
-                            poperator.Mtyp = FSWwrn 'terminate
-                            poperator.FileName = "..END Closed Exists=False"   'search string
-                            FileNameQue.Enqueue(poperator)
+                            emsg.Minx = Me.MyIndex
+                            emsg.Mtyp = FSWwrn 'terminate
+                            emsg.FileName = "..END Closed Exists=False"   'search string
+                            FileNameQue.Enqueue(emsg)
                             ' After a vanished-folder message the loop ends and the "..END Thread
                             ' Cmd" message below is queued as well, so two terminate messages
                             ' arrive.
@@ -171,24 +171,24 @@ Public Class FSWClass
                     End If
                 Loop
                 FSWObj.EnableRaisingEvents = False
-                poperator.Minx = Me.MyIndex
-                poperator.Mtyp = FSWwrn 'terminate
-                poperator.FileName = "..END Thread Cmd"   'search string
-                FileNameQue.Enqueue(poperator)
+                emsg.Minx = Me.MyIndex
+                emsg.Mtyp = FSWwrn 'terminate
+                emsg.FileName = "..END Thread Cmd"   'search string
+                FileNameQue.Enqueue(emsg)
             Else
-                poperator.Minx = Me.MyIndex
-                poperator.Mtyp = FSWwrn 'terminate
-                poperator.FileName = "..END Initially Exists=False"   'search string
-                FileNameQue.Enqueue(poperator)
+                emsg.Minx = Me.MyIndex
+                emsg.Mtyp = FSWwrn 'terminate
+                emsg.FileName = "..END Initially Exists=False"   'search string
+                FileNameQue.Enqueue(emsg)
             End If
         Catch ex As Exception
             ' Any exception ends the scan with type 19 and carries the message in FileExtension.
-            poperator.Minx = Me.MyIndex
-            poperator.Mtyp = FSWerr 'if an error
-            poperator.FilePath = FSWpath
-            poperator.FileName = "..ERROR Trap "   'error string
-            poperator.FileExtension = ex.Message  'error message
-            FileNameQue.Enqueue(poperator)
+            emsg.Minx = Me.MyIndex
+            emsg.Mtyp = FSWerr 'if an error
+            emsg.FilePath = FSWpath
+            emsg.FileName = "..ERROR Trap "   'error string
+            emsg.FileExtension = ex.Message  'error message
+            FileNameQue.Enqueue(emsg)
         End Try
         ' The watcher is released on every path out, and errors while releasing it are ignored.
         Try

@@ -11,7 +11,7 @@ Public Class Form1
     ' GLOBALS
     ' *****************************************
     Dim do_load As Boolean = True
-    Dim auto_startup As String = "N"
+    Dim regvalue As String = "N"
     Dim auto_running As Boolean = False
     Dim selected_file As String = ""
     Dim activity_select As Integer = 0
@@ -357,7 +357,7 @@ Public Class Form1
     End Sub
     ' *** MODIFY WATCH FOLDER DB
     Private Sub modBTN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles modBTN.Click
-        Dim folder2 As Form2
+        Dim frm2 As Form2
         Dim ibx As ListViewItem
         Dim selectedcollection As System.Windows.Forms.ListView.SelectedListViewItemCollection
         Form3Response = ""
@@ -366,31 +366,31 @@ Public Class Form1
             MsgBox("Modify Not Entered: No input folder selected!")
         Else
             For Each ibx In selectedcollection
-                folder2 = New Form2
+                frm2 = New Form2
                 ' folderTyp follows IF_type: 2 if the folder is checked for auto-start, 1 if it is
                 ' not.
                 If ibx.Checked = False Then
-                    folder2.folderTyp = 1
+                    frm2.folderTyp = 1
                 Else
-                    folder2.folderTyp = 2
+                    frm2.folderTyp = 2
                 End If
-                folder2.infoldertxt = ibx.Text
-                folder2.infolderID = ibx.Text
-                folder2.ShowDialog()
+                frm2.infoldertxt = ibx.Text
+                frm2.infolderID = ibx.Text
+                frm2.ShowDialog()
                 ibx.Selected = False
             Next
         End If
     End Sub
     ' *** SELECT the FORMATING for manual INPUT files
     Private Sub selectformatBTN_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles selectformatBTN.Click
-        Dim folder2 As Form2
-        folder2 = New Form2
+        Dim frm2 As Form2
+        frm2 = New Form2
         ' folderTyp 0 and the "*MANUAL*" ID open the spec picker for manual files. The choice is
         ' read back from ManualFSpec and ManualFSpecOutFolders after the dialog closes.
-        folder2.folderTyp = 0
-        folder2.infoldertxt = selected_file
-        folder2.infolderID = MANUALinfolder
-        folder2.ShowDialog()
+        frm2.folderTyp = 0
+        frm2.infoldertxt = selected_file
+        frm2.infolderID = MANUALinfolder
+        frm2.ShowDialog()
         If ManualFSpec.FS_spec Is Nothing Then
             MsgBox("No File Spec Selected")
         ElseIf ManualFSpec.FS_spec.Length > 0 Then
@@ -622,12 +622,12 @@ Public Class Form1
     ' display activity in each of the watch threads.
     ' ********************************************************
     Private Sub ActivityTmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActivityTmr.Tick
-        Dim indx, cntzz As Integer
-        Dim pctxx As Integer
+        Dim indx, busycnt As Integer
+        Dim pct As Integer
         Dim err As Exception
         ActivityTmr.Enabled = False
         indx = 0
-        cntzz = 0
+        busycnt = 0
         While indx < 10
             SyncLock tmrMutx
                 If FmtInFile(indx).Length = 0 Then
@@ -648,7 +648,7 @@ Public Class Form1
                     FmtInSz(indx) = 0
                     FmtInPtr(indx) = 0
                 Else
-                    cntzz = cntzz + 1
+                    busycnt = busycnt + 1
                 End If
             End SyncLock
             indx = indx + 1
@@ -677,23 +677,23 @@ Public Class Form1
                 ' raised to 3, so a started task shows on the bar. A size of 0 shows 0, and a
                 ' failed conversion shows 90.
                 If FmtInSz(activity_select) > 0 Then
-                    pctxx = CInt((FmtInPtr(activity_select) / FmtInSz(activity_select)) * 100)
-                    If pctxx < 3 Then
-                        pctxx = 3
+                    pct = CInt((FmtInPtr(activity_select) / FmtInSz(activity_select)) * 100)
+                    If pct < 3 Then
+                        pct = 3
                     End If
                 Else
-                    pctxx = 0
+                    pct = 0
                 End If
             Catch err
-                pctxx = 90
+                pct = 90
             End Try
             ' ProgressBar1 values are kept within 0 to 100.
-            If pctxx > 99 Then
+            If pct > 99 Then
                 ProgressBar1.Value = 100
-            ElseIf pctxx < 1 Then
+            ElseIf pct < 1 Then
                 ProgressBar1.Value = 0
             Else
-                ProgressBar1.Value = pctxx
+                ProgressBar1.Value = pct
             End If
         End If
         ' *** on terminate force auto thread to stop
@@ -701,7 +701,7 @@ Public Class Form1
         ' *** in form closing routine
         If terminate = True Then
             Application.DoEvents()
-            If cntzz = 0 Then
+            If busycnt = 0 Then
                 Me.Close()
                 Exit Sub
             End If
@@ -713,7 +713,7 @@ Public Class Form1
     ' thread messages get displayed here.
     ' ********************************************************
     Private Sub FswQueTmr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FswQueTmr.Tick
-        Dim wbusy As Boolean
+        Dim wfree As Boolean
         Dim wix As Integer
         Dim err As Exception
         Dim msg As String
@@ -729,7 +729,7 @@ Public Class Form1
             ' below.
             wix = 1
             While wix < 10
-                wbusy = True
+                wfree = True
                 SyncLock tmrMutx
                     ' ************************************************************************************************
                     ' IS OUTPUT THREAD (No. FmtThread(0) used for the manual files processed thread) AVAILABLE again?
@@ -737,16 +737,16 @@ Public Class Form1
                     Try
                         If FmtThread(wix) Is Nothing = False Then
                             If FmtThread(wix).IsAlive = True Then
-                                wbusy = False
+                                wfree = False
                             End If
                         End If
                     Catch err
                     End Try
-                    ' A slot is free only when its thread is absent or no longer alive (wbusy
+                    ' A slot is free only when its thread is absent or no longer alive (wfree
                     ' stays True) and its file name, size and position are all cleared.
                     ' ActivityTmr zeroes the size and position of idle slots, so a finished slot
                     ' is only reused after ActivityTmr has run over it.
-                    If wbusy = True And FmtInFile(wix).Length = 0 And FmtInSz(wix) = 0 And FmtInPtr(wix) = 0 Then
+                    If wfree = True And FmtInFile(wix).Length = 0 And FmtInSz(wix) = 0 And FmtInPtr(wix) = 0 Then
                         ' DQueMsg is a shared field. It is set here before FSW_evalfile(wix),
                         ' which is passed only the slot index, and it is reused for the message
                         ' section further down. If FSW_evalfile does not return 0, the dequeued
@@ -1068,24 +1068,24 @@ Public Class Form1
             MsgBox(filcpyDB.exceptionmessage & vbCrLf & "DataBase Directory = " & DB_defines.DBdirectory & vbCrLf & "DataBase File = FileCopyFormatDB.mdb", _
                 MsgBoxStyle.OkOnly, "DB Error")
         End If
-        auto_startup = Reg.GetKey("", "DisplayEnaStart", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "DisplayEnaStart", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             DBGstartCB.Checked = True
         End If
-        auto_startup = Reg.GetKey("", "DisplayEnaFiles", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "DisplayEnaFiles", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             DBGfilesCB.Checked = True
         End If
-        auto_startup = Reg.GetKey("", "DisplayEnaWatch", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "DisplayEnaWatch", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             DBGwatchCB.Checked = True
         End If
-        auto_startup = Reg.GetKey("", "DisplayEnaTask", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "DisplayEnaTask", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             DBGtaskCB.Checked = True
         End If
-        auto_startup = Reg.GetKey("", "AutoStartCurFiles", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "AutoStartCurFiles", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             ProcessCurrentCB.Checked = True
             ProcessCurrentFilesOnStart = True
         End If
@@ -1099,8 +1099,8 @@ Public Class Form1
         ' **************************************************************************************************
         '  START ALL checked-INFOLDERS on Auto Watch - get Auto-Start mode for this application instance
         ' ******************************************************
-        auto_startup = Reg.GetKey("", "AutoStartUp", "N")
-        If StrComp(auto_startup, "Y", vbTextCompare) = 0 Then
+        regvalue = Reg.GetKey("", "AutoStartUp", "N")
+        If StrComp(regvalue, "Y", vbTextCompare) = 0 Then
             StartUpAutoCB.Checked = True
             If limuse >= 0 Then
                 do_autostart()

@@ -647,7 +647,7 @@ Public Class Form2
     ''' returned above 0.
     ''' </summary>
     Private Function FScopyoutfolders() As Integer
-        Dim badcount As Integer = 0
+        Dim addcount As Integer = 0
         Dim outF As DB_defines.OutFolderDef
         outF = Nothing
         outF.OF_folder = Form3Response
@@ -659,10 +659,10 @@ Public Class Form2
             ix -= 1
             outF.OF_outfolder = SpecOutFolderCBox.Items.Item(ix).ToString
             If filcpyDB.OutFolderAdd(outF) > 0 Then
-                badcount += 1
+                addcount += 1
             End If
         Loop
-        Return badcount
+        Return addcount
     End Function
     ''' <summary>
     ''' Output folders are removed only for specs whose delete returned above 0, and cnt counts

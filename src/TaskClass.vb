@@ -59,7 +59,7 @@ Public Class TaskClass
         ' builds its work file from this first-folder path.
         outpathfilename = Me.outfolders(0) + "\" + Me.outfilename
 
-        Dim err As Integer
+        Dim lx As Integer
         Dim rtn As Integer 'copy back ok = 0, copy back error = -1, copy back requeue=1
 
         If formatit = True Then
@@ -76,14 +76,14 @@ transform:
             GoTo availcheck
         End If
 
-        err = 0
+        lx = 0
         FmtInSz(TSKindex) = outfolders.Length
-        While err < outfolders.Length
-            Dim d_test As New IO.DirectoryInfo(outfolders(err))
+        While lx < outfolders.Length
+            Dim d_test As New IO.DirectoryInfo(outfolders(lx))
             If d_test.Exists = True Then
                 'do backup test file
-                Me.outpathfilename = Me.outfolders(err) + "\" + Me.outfilename
-                err = err + 1
+                Me.outpathfilename = Me.outfolders(lx) + "\" + Me.outfilename
+                lx = lx + 1
                 FmtOutFile(TSKindex) = Me.outpathfilename
                 rtn = copyfile()
                 If rtn < 0 Then
@@ -93,11 +93,11 @@ transform:
                     ' copied in this run.
                     GoTo availcheck
                 End If
-                FmtInPtr(TSKindex) = err
+                FmtInPtr(TSKindex) = lx
                 Thread.Sleep(10)
             Else
                 'folder not found then error
-                err = err + 1
+                lx = lx + 1
                 cnt = cnt + 1
             End If
         End While
